@@ -11,8 +11,8 @@ Partial Public Class Questions_Question_Edit
                 Response.Redirect("../Logout.aspx")
             End If
             objCnn = objDB.EstablishConnection()
-            btSaveQuestion.Attributes.Add("OnClick", "javascript:return confirm('คุณต้องการบันทึกข้อมูลนี้ใช่หรือไม่')")
-            btUpdateQuestion.Attributes.Add("OnClick", "javascript:return confirm('คุณต้องการบันทึกแก้ไขข้อมูลนี้ใช่หรือไม่')")
+            btSaveQuestion.Attributes.Add("OnClick", "javascript:if (!confirm('คุณต้องการบันทึกข้อมูลนี้ใช่หรือไม่')) return false")
+            btUpdateQuestion.Attributes.Add("OnClick", "javascript:if (!confirm('คุณต้องการบันทึกแก้ไขข้อมูลนี้ใช่หรือไม่')) return false")
             If CDbl(Request.QueryString("QuestionHeader")) = 1 Then
                 lbQuestionHeader.Text = "เพิ่มข้อมูลคำถาม"
             ElseIf CDbl(Request.QueryString("QuestionHeader")) = 2 Then

@@ -1,0 +1,15 @@
+CREATE TABLE UDDType (
+  UDDTypeID INT PRIMARY KEY,
+  UDDTypeName VARCHAR(100)
+);
+INSERT INTO UDDType VALUES (4, 'Text');
+
+CREATE TABLE QuestionDefineData (
+  QDDID INT PRIMARY KEY,
+  QDDName VARCHAR(255),
+  QDDDisplayNameInFront VARCHAR(255),
+  QDDTypeID INT,
+  QDDGID INT,
+  QDDOrdering INT,
+  IsRequired INT
+);
