@@ -101,8 +101,8 @@ Public Class QuestionEditTests
 
     <Fact>
     Public Sub OrderingThatIsNoNumberShowsTheError()
-        Dim r = Post(Add, Form("btSaveQuestion=Save", "x"))
-        Assert.Matches("<div id=""ErrMsg"">System.InvalidCastException", r.Content.ReadAsStringAsync().Result)
+        Dim r = Post(Add, Form("btSaveQuestion=Save", "1<2"))
+        Assert.Contains("<div id=""ErrMsg"">Conversion from string &quot;1&lt;2&quot; to type &#39;Long&#39; is not valid.</div>", r.Content.ReadAsStringAsync().Result)
         Assert.Equal("", Rows())
     End Sub
 End Class

@@ -77,7 +77,7 @@ Partial Public Class Questions_Question_Edit
             End Using
             Response.Redirect("../Questions/Question_Setup.aspx")
         Catch ex As Exception
-            ErrMsg.InnerHtml = ex.ToString
+            ErrMsg.InnerText = ex.Message
         End Try
     End Sub
 
@@ -101,7 +101,7 @@ Partial Public Class Questions_Question_Edit
             End Using
             Response.Redirect("../Questions/Question_Setup.aspx")
         Catch ex As Exception
-            ErrMsg.InnerHtml = ex.ToString
+            ErrMsg.InnerText = ex.Message
         End Try
     End Sub
     Protected Sub btCancel_Click(sender As Object, e As EventArgs) Handles btCancel.Click
