@@ -23,10 +23,10 @@ Partial Public Class Questions_Question_Edit
             If Not IsPostBack Then
                 GetUDDType()
             End If
-            If Not Request.QueryString("QDDID") And IsNumeric(Request.QueryString("QDDID")) Then
+            If Not Request.QueryString("QDDID") Is Nothing And IsNumeric(Request.QueryString("QDDID")) Then
                 Dim tblData As New DataTable
                 tblData = objDB.List("SELECT * FROM QuestionDefineData WHERE QDDID=" & Request.QueryString("QDDID"), objCnn)
-                If Not Page.IsPostBack Then
+                If Not Page.IsPostBack And tblData.Rows.Count > 0 Then
                     If Not IsDBNull(tblData.Rows(0).Item("QDDName")) Then
                         txtQDDName.Text = CStr(tblData.Rows(0).Item("QDDName"))
                     End If
