@@ -35,14 +35,14 @@ Public Class QuestionEditTests
 
     ' Opens the page, then posts its form back with its hidden fields and the given ones.
     Private Function Post(ByVal path As String, ByVal ParamArray fields() As String) As HttpResponseMessage
-        Dim form As New Dictionary(Of String, String)
+        Dim values As New Dictionary(Of String, String)
         For Each m As Match In Regex.Matches(GetPage(path), "id=""(__\w+)"" value=""([^""]*)""")
-            form(m.Groups(1).Value) = m.Groups(2).Value
+            values(m.Groups(1).Value) = m.Groups(2).Value
         Next
         For Each field In fields
-            form(field.Split("="c)(0)) = field.Split("="c)(1)
+            values(field.Split("="c)(0)) = field.Split("="c)(1)
         Next
-        Return Client.PostAsync(Site & path, New FormUrlEncodedContent(form)).Result
+        Return Client.PostAsync(Site & path, New FormUrlEncodedContent(values)).Result
     End Function
 
     Private Shared Function Form(ByVal button As String, ByVal ordering As String) As String()
